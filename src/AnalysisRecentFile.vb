@@ -28,16 +28,14 @@ Public Class AnalysisRecentFile : Inherits RecentFile : Implements IAnalysisRece
     Protected Overrides Function ObjetoReciente() As Object
         ' Reopens the entry by rebuilding a report definition from its file location.
         Dim rd = Me.Location.Cast(Of IFileLocation)().ToReportDefinition
-        Dim data = Dashboard.Abrir(rd)
-        Return data
+        Return Dashboard.Abrir(rd)
     End Function
 
     Protected Overrides Async Function ObjetoRecienteAsync(token As Threading.CancellationToken) _
                                                     As Task(Of Object)
         Dim rd = Me.Location.Cast(Of IFileLocation)().ToReportDefinition
         ' The token goes on to the dashboard so a slow reopen can be cancelled.
-        Dim data = Await Dashboard.AbrirAsync(rd, token)
-        Return data
+        Return Await Dashboard.AbrirAsync(rd, token)
     End Function
 
 End Class ' AnalysisRecentFile
